@@ -518,8 +518,9 @@ Partial Public Class StermApp : Inherits Form
         ' The ini name is resolved against the executable's folder, not the current directory.
         FileName = CurrentPath.Substring(0, CurrentPath.LastIndexOf("\") + 1) + FileName
         If File.Exists(FileName) Then
-            ' FileName is already absolute here, so Path.Combine returns it unchanged.
-            FileName = Path.Combine(Application.ExecutablePath, FileName)
+            ' Absolute on Windows and left unchanged; elsewhere the folder above is empty, so the
+            ' name is made absolute against the current directory, as File.Exists checked it.
+            FileName = Path.GetFullPath(FileName)
             Dim csvName01 As StringBuilder = New StringBuilder(255)
             Dim csvName02 As StringBuilder = New StringBuilder(255)
             Dim imagePath As StringBuilder = New StringBuilder(255)
