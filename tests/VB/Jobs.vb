@@ -100,7 +100,7 @@ Public Class Jobs
             Assert.Contains("Scan Nurse ID:", app.Feed("00000000K,L", "SendSTermData"))
             Assert.Contains(">N042</T>", app.Feed("00000000B,N042", "SendSTermData"))
             Assert.Contains("Record Saved!", app.Feed("00000000K,L", "SendSTermData"))
-            Assert.Contains(vbCrLf + "1002,Mary Jones,F,14,p002.bmp,Temperature,Insulin,Blood sugar,Diet,N042" + vbCrLf, File.ReadAllText(Path.Combine(app.Folder, "PatientCare.csv"), Encoding.Unicode))
+            Assert.Contains(vbCrLf + "1002,Mary Jones,F,14,p002.bmp,Temperature,Insulin,Blood sugar,Diet,Walk,N042" + vbCrLf, File.ReadAllText(Path.Combine(app.Folder, "PatientCare.csv"), Encoding.Unicode))
         End Using
     End Sub
 

@@ -60,7 +60,7 @@ Public Class Rules
 
     <Theory>
     <InlineData("StockTaking.csv", "P003", "P003,Stapler,B-03,8", "P003,Stapler,B-03,5")>
-    <InlineData("PatientCare.csv", "1003", "1003,Peter Brown,M,21,p003.bmp,Pulse,Painkiller,X-ray,Fluids,Rest", "1003,Peter Brown,M,21,p003.bmp,Pulse,Painkiller,X-ray,Fluids,N007")>
+    <InlineData("PatientCare.csv", "1003", "1003,Peter Brown,M,21,p003.bmp,Pulse,Painkiller,X-ray,Fluids,Rest,N-01", "1003,Peter Brown,M,21,p003.bmp,Pulse,Painkiller,X-ray,Fluids,Rest,N007")>
     Public Sub ModfCsvWritesTheEnteredValueIntoTheLastColumn(ByVal file As String, ByVal code As String, ByVal before As String, ByVal after As String)
         Using app As New Sterm()
             Dim info As New StermApp.PageInfo With {.param = New String(11) {}}
