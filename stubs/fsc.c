@@ -124,7 +124,14 @@ static int search(const char *name, const char *s)
     return h;
 }
 int SearchCOMA(const char *s) { return search("SearchCOMA", s); }
-int SearchCOMW(const char *s) { return search("SearchCOMW", s); }
+/* the wide entry point reads UTF-16 (Windows wchar_t); characters past ASCII become '?' */
+int SearchCOMW(const uint16_t *w)
+{
+    char s[128]; size_t n = 0;
+    for (; w && w[n] && n < sizeof s - 1; n++) s[n] = w[n] < 128 ? (char)w[n] : '?';
+    s[n] = 0;
+    return search("SearchCOMW", w ? s : NULL);
+}
 
 int IfConnected(int h)
 {

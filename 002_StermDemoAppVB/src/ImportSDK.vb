@@ -51,7 +51,7 @@ Module ImportSDK
 
     'INI 파일을 이용하려면 아래 2 함수 참조
     <DllImport("kernel32")> _
-    Function WritePrivateProfileString(ByVal section As String, ByVal key As String, ByVal val As String, ByVal filePath As String) As Long
+    Function WritePrivateProfileString(ByVal section As String, ByVal key As String, ByVal val As String, ByVal filePath As String) As Integer
 
     End Function
 

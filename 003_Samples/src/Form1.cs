@@ -9,13 +9,13 @@ namespace Samples
         private const string SDK_NAME = "FSC.dll";
 
         /// <summary>
-        /// The string is passed without a CharSet, so the marshaller sends ANSI text to both the A
-        /// and W entry points.
+        /// The A entry point takes its string without a CharSet, so the marshaller sends ANSI text;
+        /// the W entry point sets CharSet.Unicode and gets wide text.
         /// </summary>
         [DllImport("FSC.dll", EntryPoint = "SearchCOMA", CallingConvention = CallingConvention.StdCall)]
         public static extern int SearchCOMA(string str);
 
-        [DllImport("FSC.dll", EntryPoint = "SearchCOMW", CallingConvention = CallingConvention.StdCall)]
+        [DllImport("FSC.dll", EntryPoint = "SearchCOMW", CallingConvention = CallingConvention.StdCall, CharSet = CharSet.Unicode)]
         public static extern int SearchCOMW(string str);
 
         [DllImport("FSC.dll", EntryPoint = "Disconnect", CallingConvention = CallingConvention.StdCall)]

@@ -8,11 +8,11 @@ namespace Samples
         const string SDK_NAME = "FSC.dll";
         /// <summary>
         /// The A and W entry points take ANSI and wide strings; the default marshalling of string
-        /// is ANSI, so using SearchCOMW this way passes narrow characters.
+        /// is ANSI, so SearchCOMW sets CharSet.Unicode to pass wide characters.
         /// </summary>
         [DllImport(SDK_NAME, EntryPoint = "SearchCOMA")]
         public static extern int SearchCOMA(string str);
-        [DllImport(SDK_NAME, EntryPoint = "SearchCOMW")]
+        [DllImport(SDK_NAME, EntryPoint = "SearchCOMW", CharSet = CharSet.Unicode)]
         public static extern int SearchCOMW(string str);
         [DllImport(SDK_NAME, EntryPoint = "Disconnect")]
         public static extern int Disconnect(int hConnect);

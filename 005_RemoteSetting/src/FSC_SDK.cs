@@ -12,13 +12,13 @@ namespace RemoteSetting
         const string SDK_NAME = "FSC.dll";
 
         /// <summary>
-        /// No CharSet is given, so the string marshals as ANSI by default; the W entry point
-        /// likewise receives ANSI text unless CharSet.Unicode is added.
+        /// No CharSet is given for the A entry point, so its string marshals as ANSI by default;
+        /// the W entry point takes its string as Unicode.
         /// </summary>
         [DllImport(SDK_NAME, EntryPoint = "SearchCOMA")]
         public static extern int SearchCOMA(string str);
 
-        [DllImport(SDK_NAME, EntryPoint = "SearchCOMW")]
+        [DllImport(SDK_NAME, EntryPoint = "SearchCOMW", CharSet = CharSet.Unicode)]
         public static extern int SearchCOMW(string str);
 
         [DllImport(SDK_NAME, EntryPoint = "Disconnect")]

@@ -29,10 +29,9 @@ namespace StermDemoApp_CCharp
         public static extern int SearchCOMA(String str);
 
         /// <summary>
-        /// SearchCOMW is the wide-character export. String marshalling uses the DllImport default,
-        /// so the string passed to it follows that default too.
+        /// SearchCOMW is the wide-character export, so its string is marshalled as Unicode.
         /// </summary>
-        [DllImport(Dllname, EntryPoint = "SearchCOMW")]
+        [DllImport(Dllname, EntryPoint = "SearchCOMW", CharSet = CharSet.Unicode)]
         public static extern int SearchCOMW(String str);
         
         /// <summary>
@@ -89,13 +88,12 @@ namespace StermDemoApp_CCharp
         #region INI configure
 
         /// <summary>
-        /// Standard Windows INI writers and readers. The Windows API returns a BOOL from
-        /// WritePrivateProfileString, so the value declared as long here holds no meaningful upper
-        /// bits. GetPrivateProfileString copies at most size chars into retVal, and retVal's
+        /// Standard Windows INI writers and readers. The Windows API returns a 32-bit BOOL from
+        /// WritePrivateProfileString, read here as int. GetPrivateProfileString copies at most size chars into retVal, and retVal's
         /// capacity must be at least that.
         /// </summary>
         [DllImport("kernel32")]
-        public static extern long WritePrivateProfileString(string section, string key, string val, string filePath);
+        public static extern int WritePrivateProfileString(string section, string key, string val, string filePath);
 
         [DllImport("kernel32")]
         public static extern int GetPrivateProfileString(string section, string key, string def, StringBuilder retVal, int size, string filePath);
