@@ -535,6 +535,7 @@ namespace SampleCheck
             this.label18.Size = new Size(0x77, 15);
             this.label18.TabIndex = 40;
             this.label18.Text = "Message Alignment:";
+            this.cb_error_message_alignment.DropDownStyle = ComboBoxStyle.DropDownList;
             this.cb_error_message_alignment.FormattingEnabled = true;
             this.cb_error_message_alignment.Items.AddRange(new object[] { "Messge_Alignment_Left", "Messge_Alignment_Center", "Messge_Alignment_Right" });
             this.cb_error_message_alignment.Location = new Point(0xa8, 0x128);
@@ -547,6 +548,7 @@ namespace SampleCheck
             this.label19.Size = new Size(0x77, 15);
             this.label19.TabIndex = 0x18;
             this.label19.Text = "Message Alignment:";
+            this.cb_succes_message_alignment.DropDownStyle = ComboBoxStyle.DropDownList;
             this.cb_succes_message_alignment.FormattingEnabled = true;
             this.cb_succes_message_alignment.Items.AddRange(new object[] { "Messge_Alignment_Left", "Messge_Alignment_Center", "Messge_Alignment_Right" });
             this.cb_succes_message_alignment.Location = new Point(0xa8, 0x107);

@@ -28,5 +28,14 @@ namespace Tests
             finally { timer.Dispose(); }
             return texts;
         }
+
+        /// <summary>Types text into a combo box as a user does: one WM_CHAR a character to its edit part, or to the box itself when it has none.</summary>
+        public static void Type(ComboBox box, string text)
+        {
+            Control target = (Control)typeof(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(box) ?? box;
+            MethodInfo wndProc = typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance);
+            foreach (char c in text)
+                wndProc.Invoke(target, new object[] { Message.Create(target.Handle, 0x0102, (IntPtr)c, IntPtr.Zero) });
+        }
     }
 }

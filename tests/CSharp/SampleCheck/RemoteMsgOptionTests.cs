@@ -58,6 +58,9 @@ namespace Tests
                 Field<ComboBox>(d, "cb_error_msg_codepage").SelectedIndex = 10;
                 Field<ComboBox>(d, "cb_error_msg_vib").SelectedIndex = 0;
                 Field<TextBox>(d, "tb_error_msg_content").Text = "Jam";
+                // typed text that is no item leaves the alignment picked
+                Ui.Type(Field<ComboBox>(d, "cb_succes_message_alignment"), "Top");
+                Ui.Type(Field<ComboBox>(d, "cb_error_message_alignment"), "Top");
             });
             Assert.Equal(new ushort[] { 850, 3, 1, 2, 4, 5, 8, 0, 2 }, seen.success);
             Assert.Equal(new ushort[] { 932, 1, 0, 2, 1, 2, 10, 1, 1 }, seen.error);
