@@ -202,7 +202,7 @@ namespace RemoteSetting
         }
 
         /// <summary>
-        /// Stays 0 until Open COM sets it. Every enter, exit and get call uses it.
+        /// Stays 0 until Open COM sets it. Every enter, exit, set and get call uses it.
         /// </summary>
         int hConnect = 0;			// connect handle
 		int RetAPI = 0;
@@ -270,7 +270,7 @@ namespace RemoteSetting
             param_ean.EAN_FamilyAddendaSeparator = get_value_by_index(cb_ean_40.SelectedIndex);
             param_ean.EAN_SupplementControl = get_value_by_index(cb_ean_80.SelectedIndex);
 
-            return FSC_SDK.SetEAN(0, ref param_ean, option_all);
+            return FSC_SDK.SetEAN(hConnect, ref param_ean, option_all);
         }
 
         private int DoAPI_GetEAN()
@@ -321,7 +321,7 @@ namespace RemoteSetting
             param_code39.MaximumLength = (Byte)(get_value_by_index(cb_c39_80.SelectedIndex) + 1);
             param_code39.Code39SecurityLevel = get_value_by_index(cb_c39_100.SelectedIndex);
 
-            return FSC_SDK.SetCode39(0, ref param_code39, option_all);
+            return FSC_SDK.SetCode39(hConnect, ref param_code39, option_all);
         }
 
         private int DoAPI_GetCode39()
@@ -383,6 +383,9 @@ namespace RemoteSetting
                     break;
                 case ERR_COMM_RESPONSE_TIMEOUT:
                     RetInfo = "Comm Response Timeout Error!";
+                    break;
+                case ERR_COMM_DATA_FORMAT:
+                    RetInfo = "Comm Data Format Error!";
                     break;
                 case ERR_NOT_SUPPORT:
                     RetInfo = "Not Support Error!";
@@ -644,6 +647,7 @@ namespace RemoteSetting
             catch (Exception e)
             {
                 System.Console.WriteLine(e.Message.ToString());
+                ret = ERR_EXECUTE_ACTION;
             }
 
             // Freed after the call returns, so the pointer is only valid during
@@ -689,6 +693,7 @@ namespace RemoteSetting
             catch (Exception e)
             {
                 System.Console.WriteLine(e.Message.ToString());
+                ret = ERR_EXECUTE_ACTION;
             }
 
             // Runs after the call or after its exception is caught, so the unmanaged buffer is
