@@ -111,8 +111,13 @@ Public Class ScriptGenerator
         j = 0
         nCellCount = GetCellCount(text)
 
-        ' The row count is the cell count rounded up to 16-cell rows, so 40 cells give 3 rows.
-        nLine = nCellCount \ 16
+        ' The row count is the number of 16-cell rows GetCharCountPerLine fills, so 40 cells
+        ' give 3 rows, or 4 when a two-cell character wrapping early leaves an unused cell.
+        Do While i < text.Length
+            i += GetCharCountPerLine(text.Substring(i), 16, j)
+            nLine += 1
+        Loop
+        i = 0
 
 
         space = MaxLetterPerLine - nCellCount
@@ -120,10 +125,6 @@ Public Class ScriptGenerator
 
         If nCellCount = 0 Then
             Return text
-        End If
-
-        If nCellCount Mod 16 > 0 Then
-            nLine += 1
         End If
 
         byteCoding = New Byte(180) {}
@@ -240,7 +241,7 @@ Public Class ScriptGenerator
 
         j = 0
 
-        capLen = GetCellCount(caption)
+        capLen = GetCellCount(If(caption, ""))
         txtLen = GetCellCount(content)
 
         nMaxPerLine = MaxLetterPerLine - capLen
@@ -259,13 +260,16 @@ Public Class ScriptGenerator
             Return content
         End If
 
-        ' The row count is rounded up. For example, 30 content cells beside a 6-cell caption (12
-        ' cells per row) give 3 rows.
-        nLine = txtLen \ nMaxPerLine
-
-        If txtLen Mod nMaxPerLine <> 0 Then
-            nLine = nLine + 1
-        End If
+        ' The row count is the number of rows GetCharCountPerLine fills. For example, 30 content
+        ' cells beside a 6-cell caption (12 cells per row) give 3 rows, or 4 when two-cell
+        ' characters wrapping early leave unused cells. A row too narrow for the next character
+        ' still counts it, so the count ends.
+        nLine = 0
+        Do While i < content.Length
+            i += Math.Max(GetCharCountPerLine(content.Substring(i), nMaxPerLine, j), 1)
+            nLine += 1
+        Loop
+        i = 0
 
         If txtLen <= nMaxPerLine Then
             Return content

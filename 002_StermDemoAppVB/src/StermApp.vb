@@ -19,7 +19,8 @@ Partial Public Class StermApp : Inherits Form
     Private OP As UInt32
     Private myCallBack As DelegateNotifyCallBack
     Private UnmanagedPointerBuf As IntPtr = System.Runtime.InteropServices.Marshal.AllocHGlobal(256)
-    Private RecordSuffix As Byte() = New Byte(1) {}
+    ' CR LF until an R frame sets another suffix, the same default OP registers at connect.
+    Private RecordSuffix As Byte() = New Byte() {&HD, &HA}
 
     Structure Tag_IniData
         Dim NetProt As String
@@ -563,9 +564,10 @@ Partial Public Class StermApp : Inherits Form
         Try
             While out_loop
                 str = NewSr.ReadLine()
-                ' Comparing a String with Nothing in VB treats Nothing as "", so a blank line
-                ' ends the read just like end of file, and rows after it are never loaded.
-                If str <> Nothing Then
+                ' Only end of file (Nothing) ends the read; a blank line is skipped, so rows
+                ' after it are still loaded.
+                If str IsNot Nothing Then
+                    If str = "" Then Continue While
 
                     ' Fields are split on every comma with no quoting, so values must not
                     ' contain commas. ModfCSV writes them back the same way.
@@ -601,6 +603,7 @@ Partial Public Class StermApp : Inherits Form
             NewFs.Close()
             Return dt
         Catch ex As Exception
+            NewSr.Close()
             textBox1.AppendText(ex.ToString())
             MessageBox.Show(ex.ToString())
             Return Nothing
@@ -747,7 +750,9 @@ Partial Public Class StermApp : Inherits Form
 
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         CP.QuitPage(Page_Info)
-        ' The buffer handed to EnableDecodeNotify is released only here, when the form closes.
+        ' Disconnecting first stops the notification that writes into the buffer handed to
+        ' EnableDecodeNotify; the buffer is released only here, when the form closes.
+        If IfConnected(hConnect) Then Disconnect(hConnect)
         System.Runtime.InteropServices.Marshal.FreeHGlobal(UnmanagedPointerBuf)
     End Sub
 

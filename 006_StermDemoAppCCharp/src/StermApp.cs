@@ -33,7 +33,8 @@ namespace StermDemoApp_CCharp
         // Held in a field so the delegate stays referenced for as long as it is registered.
         private DelegateNotifyCallBack myCallBack;
         private IntPtr UnmanagedPointerBuf = Marshal.AllocHGlobal(256);
-        private byte[] RecordSuffix = new byte[2];
+        // CR LF until an R frame sets another suffix, the same default OP registers at connect.
+        private byte[] RecordSuffix = new byte[] { 0xD, 0xA };
 
         public delegate void InvokeDelegate(byte[] rs);
 
@@ -153,7 +154,10 @@ namespace StermDemoApp_CCharp
         private void StermApp_Closing(object sender, CancelEventArgs e)
         {
             CP.QuitPage(ref Page_Info);
-            // The buffer handed to EnableDecodeNotify is released only here.
+            // Disconnecting first stops the notification that writes into the buffer handed to
+            // EnableDecodeNotify; the buffer is released only here.
+            if (ImportSDK.IfConnected(hConnect))
+                ImportSDK.Disconnect(hConnect);
             Marshal.FreeHGlobal(UnmanagedPointerBuf);
         }
 
@@ -583,8 +587,8 @@ namespace StermDemoApp_CCharp
         }
 
         /// <summary>
-        /// The first line becomes the column names and later lines become rows, up to the first
-        /// blank line. Returns null if the file is missing or reading fails.
+        /// The first line becomes the column names and later lines become rows; blank lines are
+        /// skipped. Returns null if the file is missing or reading fails.
         /// </summary>
         public DataTable ReadCSV(string path, string TableName)
         {
@@ -602,8 +606,10 @@ namespace StermDemoApp_CCharp
             string str = null;
             try
             {
-                while (!string.IsNullOrEmpty(str = NewSr.ReadLine()))
+                while ((str = NewSr.ReadLine()) != null)
                 {
+                    if (str == "")
+                        continue;
                     // Fields are split on every comma with no quoting.
                     string[] strValues = str.Split(',');
                     if (is_Col_row)
@@ -628,6 +634,7 @@ namespace StermDemoApp_CCharp
             }
             catch (Exception ex)
             {
+                NewSr.Close();
                 textBox1.AppendText(ex.ToString());
                 MessageBox.Show(ex.ToString());
                 return null;

@@ -65,6 +65,10 @@ Public Class Jobs
         Using app As New Sterm()
             app.Connect()
             Assert.Equal("Connected!" + vbCrLf, app.Messages)
+            ' The first scan comes before any R frame, under the CR LF suffix registered at connect.
+            app.Feed("00000000K,A", "SendSTermData")
+            app.Feed("00000000K,L", "SendSTermData")
+            Assert.Contains(">Notebook A5</T>", app.Feed("00000000B,P002", "SendSTermData"))
             app.Feed("00000000R;RS=13,10;", "SendSTermData", "EnableDecodeNotify")
             app.Feed("00000000K,A", "SendSTermData")
             app.Feed("00000000K,L", "SendSTermData")

@@ -94,16 +94,32 @@ Public Class Rules
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ReadCsvSkipsABlankLineAndKeepsTheRowsAfterIt()
+        Dim file As String = Path.GetTempFileName()
+        IO.File.WriteAllText(file, "A,B" + vbCrLf + "1,2" + vbCrLf + vbCrLf + "3,4", Encoding.Unicode)
+        Try
+            Using form As New StermApp()
+                Dim table As DataTable = form.ReadCSV(file, "Table")
+                Assert.Equal({"1,2", "3,4"}, table.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+            End Using
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
     <Theory>
-    <InlineData(ScriptGenerator.Left, " Patient Care Inf  ormation         ")>
-    <InlineData(ScriptGenerator.Center, " Patient Care Inf      ormation     ")>
-    <InlineData(ScriptGenerator.Right, " Patient Care Inf          ormation ")>
-    Public Sub TextAlignmentWrapsIntoPaddedRowsOf18(ByVal align As Integer, ByVal rows As String)
-        Assert.Equal(rows, New ScriptGenerator().TextAlignment("Patient Care Information", align))
+    <InlineData("Patient Care Information", ScriptGenerator.Left, " Patient Care Inf  ormation         ")>
+    <InlineData("Patient Care Information", ScriptGenerator.Center, " Patient Care Inf      ormation     ")>
+    <InlineData("Patient Care Information", ScriptGenerator.Right, " Patient Care Inf          ormation ")>
+    <InlineData("Dépôt réservé", ScriptGenerator.Left, " Dépôt réservé    ")>
+    Public Sub TextAlignmentWrapsIntoPaddedRowsOf18(ByVal text As String, ByVal align As Integer, ByVal rows As String)
+        Assert.Equal(rows, New ScriptGenerator().TextAlignment(text, align))
     End Sub
 
     <Theory>
     <InlineData("D:", "Notebook A5", "Notebook A5")>
+    <InlineData(Nothing, "Notebook A5", "Notebook A5")>
     <InlineData("Name:", "Alexandra Catherine Whitfield", "Alexandra Cat     herine Whitfi     eld")>
     Public Sub ListAlignmentWrapsBesideTheCaption(ByVal caption As String, ByVal content As String, ByVal rows As String)
         Assert.Equal(rows, New ScriptGenerator().ListAlignment(caption, content))

@@ -28,6 +28,7 @@ namespace Tests.StermDemoAppCCharp
         [InlineData("Patient Care Summary", ScriptGenerator.Left, "Patient Care Summary                ")]
         [InlineData("Patient Care Summary", ScriptGenerator.Right, "Patient Care Summa                ry")]
         [InlineData("", ScriptGenerator.Center, "")]
+        [InlineData("aЖЖЖЖЖЖЖЖЖЖЖЖЖЖЖЖЖb", ScriptGenerator.Left, "aЖЖЖЖЖЖЖЖ ЖЖЖЖЖЖЖЖЖb                 ")]
         public void TextAlignmentPadsEveryLineTo18Cells(string text, int align, string expected)
         {
             Assert.Equal(expected, new ScriptGenerator().TextAlignment(ref text, align));
@@ -36,6 +37,7 @@ namespace Tests.StermDemoAppCCharp
         [Theory]
         [InlineData("P:", "Pencil HB", "Pencil HB")]
         [InlineData("", "Peter Brown-Smithson", "Peter Brown-Smithson")]
+        [InlineData(null, "Peter Brown-Smithson", "Peter Brown-Smithson")]
         [InlineData("Name:", "Peter Brown-Smithson", "Peter Brown-S     mithson")]
         [InlineData("1.", "Blood pressure and temperature twice a day", "Blood pressure a  nd temperature t  wice a day")]
         public void ListAlignmentWrapsContentUnderItsColumn(string caption, string content, string expected)

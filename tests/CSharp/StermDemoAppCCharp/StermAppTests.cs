@@ -126,7 +126,7 @@ namespace Tests.StermDemoAppCCharp
             Assert.Single(Regex.Matches(Log(), "EnableDecodeNotify"));
             Assert.Matches(@"Connected!\s+Disconnected!\s+Open COM failed!\s*$", Get<TextBox>("textBox1").Text);
             form.Close();
-            Assert.EndsWith("Data=<Doc QT=\"1\"></Doc>\n", Log());
+            Assert.Matches("Data=<Doc QT=\"1\"></Doc>\nIfConnected h=\\d+ ret=0\n$", Log());
         }
 
         [Fact]
@@ -148,12 +148,22 @@ namespace Tests.StermDemoAppCCharp
         {
             var before = Csv("StockTaking.csv");
             var key = before[1].Split(',')[0];
-            Session(new[] { "STERM001R;RS=13,10", "STERM001K:A", "STERM001K:L", "STERM001B:NOSUCH", "STERM001K:A",
+            // The first scan comes before any R frame, under the CR LF suffix registered at connect.
+            Session(new[] { "STERM001K:A", "STERM001K:L", "STERM001B:" + key,
+                            "STERM001R;RS=13,10", "STERM001K:A", "STERM001K:L", "STERM001B:NOSUCH", "STERM001K:A",
                             "STERM001B:" + key, "STERM001K:L", "STERM001Q:57", "STERM001K:L" },
-                "Scan Product NO.", ">NOSUCH</T><T>\\r</T><T FC=\"#FFFF00\">Data not found!", "Scan Product NO.",
+                "Scan Product NO.", "LK=\"Correct\"", ">" + key + "<", "Frame=STERM001R;RS=13,10", "Scan Product NO.", ">NOSUCH</T><T>\\r</T><T FC=\"#FFFF00\">Data not found!", "Scan Product NO.",
                 "LK=\"Correct\"", ">" + key + "<", "Input Quantity", "LK=\"Save\"", ">57<", "Record Saved!");
             var expected = before.Select(l => l.StartsWith(key + ",") ? l.Substring(0, l.LastIndexOf(',') + 1) + "57" : l);
             Assert.Equal(expected, Csv("StockTaking.csv"));
+        }
+
+        [Fact]
+        public void ReadCsvSkipsABlankLineAndKeepsTheRowsAfterIt()
+        {
+            var file = Path.Combine(dir, "blank.csv");
+            File.WriteAllText(file, "A,B\r\n1,2\r\n\r\n3,4", Encoding.Unicode);
+            Assert.Equal(new[] { "1,2", "3,4" }, form.ReadCSV(file, "T").Rows.Cast<DataRow>().Select(r => string.Join(",", r.ItemArray)));
         }
 
         [Fact]

@@ -119,18 +119,19 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
             int bNFullLine = 0;
 
             int cellcount = GetCellCount(text);
-            // The line count is rounded up below. For example, 40 cells gives 40 / 18 = 2, and
-            // since the remainder is nonzero, 3 lines.
-            int count = cellcount / MaxLetterPerLine;
+            // The line count is the number of 18-cell lines GetCharCountPerLine fills. For
+            // example, 40 cells give 3 lines, or 4 when a wide char wrapping early leaves an
+            // unused cell.
+            int count = 0;
+            for (lineindex = 0; lineindex < text.Length; count++)
+                lineindex += GetCharCountPerLine(text.Substring(lineindex), MaxLetterPerLine, ref bNFullLine);
+            lineindex = 0;
             int spaceremain = MaxLetterPerLine - cellcount;
             int space = spaceremain / 2;
 
             // Empty text is returned unchanged before any substring work.
             if (cellcount == 0)
                 return text;
-
-            if ((cellcount % MaxLetterPerLine) != 0)
-                count++;
 
             byte[] bString = new byte[MaxLetter];
             for (i = 0; i < MaxLetter; i++)
@@ -217,7 +218,7 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
             int lineEnd;
             int bNFullLine = 0;
 
-            int cellcount = GetCellCount(caption);
+            int cellcount = GetCellCount(caption ?? "");
             int cellcountc = GetCellCount(content);
             // Content wraps in the width left after the caption. Each wrapped line is then
             // followed by caption-width spaces, so the next line starts under the content column
@@ -236,10 +237,12 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
             if (cellcount == 0 || maxtmp <= 0)
                 return content;
 
-            int count = cellcountc / maxtmp;
-
-            if ((cellcountc % maxtmp) != 0)
-                count++;
+            // Lines are counted as GetCharCountPerLine fills them, so wide chars wrapping early
+            // add a line. A line too narrow for the next char still counts it, so the count ends.
+            int count = 0;
+            for (lineindex = 0; lineindex < content.Length; count++)
+                lineindex += System.Math.Max(GetCharCountPerLine(content.Substring(lineindex), maxtmp, ref bNFullLine), 1);
+            lineindex = 0;
             // Content that fits on the first line needs no wrapping.
             if (maxtmp >= cellcountc)
                 return content;
