@@ -89,8 +89,8 @@ namespace StermDemoApp_CCharp
 
         /// <summary>
         /// Standard Windows INI writers and readers. The Windows API returns a 32-bit BOOL from
-        /// WritePrivateProfileString, read here as int. GetPrivateProfileString copies at most size chars into retVal, and retVal's
-        /// capacity must be at least that.
+        /// WritePrivateProfileString, read here as int. GetPrivateProfileString copies at most size
+        /// chars into retVal, and retVal's capacity must be at least that.
         /// </summary>
         [DllImport("kernel32")]
         public static extern int WritePrivateProfileString(string section, string key, string val, string filePath);
