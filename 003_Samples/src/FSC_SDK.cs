@@ -12,40 +12,40 @@ namespace Samples
         /// The A entry point takes its string without a CharSet, so the marshaller sends ANSI text;
         /// the W entry point sets CharSet.Unicode and gets wide text.
         /// </summary>
-        [DllImport("FSC.dll", EntryPoint = "SearchCOMA", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "SearchCOMA", CallingConvention = CallingConvention.StdCall)]
         public static extern int SearchCOMA(string str);
 
-        [DllImport("FSC.dll", EntryPoint = "SearchCOMW", CallingConvention = CallingConvention.StdCall, CharSet = CharSet.Unicode)]
+        [DllImport(SDK_NAME, EntryPoint = "SearchCOMW", CallingConvention = CallingConvention.StdCall, CharSet = CharSet.Unicode)]
         public static extern int SearchCOMW(string str);
 
-        [DllImport("FSC.dll", EntryPoint = "Disconnect", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "Disconnect", CallingConvention = CallingConvention.StdCall)]
         public static extern int Disconnect(int hConnect);
 
-        [DllImport("FSC.dll", EntryPoint = "IfConnected", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "IfConnected", CallingConvention = CallingConvention.StdCall)]
         public static extern bool IfConnected(int hConnect);
 
-        [DllImport("FSC.dll", EntryPoint = "GetLastErrorCode", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "GetLastErrorCode", CallingConvention = CallingConvention.StdCall)]
         public static extern int GetLastErrorCode(int hConnect);
 
-        [DllImport("FSC.dll", EntryPoint = "GetDeviceInfo", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "GetDeviceInfo", CallingConvention = CallingConvention.StdCall)]
         public static extern int GetDeviceInfo(int i, ref devInfo di, UInt32 option);
 
-        [DllImport("FSC.dll", EntryPoint = "Paging", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "Paging", CallingConvention = CallingConvention.StdCall)]
         public static extern int Paging(int hConnect);
 
-        [DllImport("FSC.dll", EntryPoint = "RemoteIndication", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "RemoteIndication", CallingConvention = CallingConvention.StdCall)]
         public static extern int RemoteIndication(int hConnect, ref REMOTE_INDICATION setting, UInt32 option);
 
-        [DllImport("FSC.dll", EntryPoint = "RemoteMessage", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "RemoteMessage", CallingConvention = CallingConvention.StdCall)]
         public static extern int RemoteMessage(int hConnect, ref REMOTE_MESSAGE setting);
 
-        [DllImport("FSC.dll", EntryPoint = "RemoteClear", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "RemoteClear", CallingConvention = CallingConvention.StdCall)]
         public static extern int RemoteClear(int hConnect);
 
-        [DllImport("FSC.dll", EntryPoint = "RemoteLock", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "RemoteLock", CallingConvention = CallingConvention.StdCall)]
         public static extern int RemoteLock(int hConnect, ref REMOTE_LOCK setting);
 
-        [DllImport("FSC.dll", EntryPoint = "RemoteUnlock", CallingConvention = CallingConvention.StdCall)]
+        [DllImport(SDK_NAME, EntryPoint = "RemoteUnlock", CallingConvention = CallingConvention.StdCall)]
         public static extern int RemoteUnlock(int hConnect);
     }
 
