@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.Collections.Generic;
 using System.Drawing;
 using System.Windows.Forms;
-using System.Runtime.CompilerServices;
 
 namespace SampleCheck
 {
@@ -13,7 +12,6 @@ namespace SampleCheck
     /// </summary>
     public class RemoteMsgOption : Form
     {
-        // Fields
         private ComboBox cb_msg_type;
         private IContainer components = null;
         private ComboBox cb_beep_type;
@@ -50,31 +48,14 @@ namespace SampleCheck
         private ComboBox cb_error_msg_codepage;
         private Label label17;
         private TextBox tb_error_msg_content;
-        private delegate_form_msg_option form_msg_option_handler;
         public ComboBox cb_msg_codepage;
         private Label label19;
         private ComboBox cb_error_message_alignment;
         private Label label18;
         private ComboBox cb_succes_message_alignment;
 
-        // Events
-        public event delegate_form_msg_option form_msg_option_event
-        {
-            // Synchronized locks on this form instance, so concurrent subscribe and unsubscribe
-            // calls cannot lose a handler.
-            [MethodImpl(MethodImplOptions.Synchronized)]
-            add
-            {
-                this.form_msg_option_handler = (delegate_form_msg_option)Delegate.Combine(this.form_msg_option_handler, value);
-            }
-            [MethodImpl(MethodImplOptions.Synchronized)]
-            remove
-            {
-                this.form_msg_option_handler = (delegate_form_msg_option)Delegate.Remove(this.form_msg_option_handler, value);
-            }
-        }
+        public event delegate_form_msg_option form_msg_option_event;
 
-        // Methods
         public RemoteMsgOption()
         {
             this.InitializeComponent();
@@ -173,7 +154,7 @@ namespace SampleCheck
             SimpleCheck.error_msg = this.tb_error_msg_content.Text;
             // Raised only after both option arrays and the error text are stored, so subscribers
             // read the new settings.
-            this.form_msg_option_handler();
+            this.form_msg_option_event();
         }
 
         private void cb_msg_codepage_MouseEnter(object sender, EventArgs e)
