@@ -100,7 +100,6 @@ Public Class ScriptGenerator
         Dim off As Integer
         Dim nCellCount As Integer
         Dim nLine As Integer
-        Dim nbNotFullLine As Integer
         Dim nAdder As Object
         Dim space As Integer
         Dim max As Integer
@@ -127,9 +126,9 @@ Public Class ScriptGenerator
             Return text
         End If
 
-        byteCoding = New Byte(180) {}
+        byteCoding = New Byte(MaxLetter) {}
 
-        For off = 0 To 179
+        For off = 0 To MaxLetter - 1
             byteCoding(off) = 0
         Next
 
@@ -246,9 +245,9 @@ Public Class ScriptGenerator
 
         nMaxPerLine = MaxLetterPerLine - capLen
 
-        byteCoding = New Byte(180) {}
+        byteCoding = New Byte(MaxLetter) {}
 
-        For off = 0 To 179
+        For off = 0 To MaxLetter - 1
             byteCoding(off) = 0
         Next
 

@@ -11,8 +11,7 @@ Public Class CreatePage
 
     Public Const MaxSize As Integer = 8192
     ''' <summary>
-    ''' Colours are "#RRGGBB" hex strings. CreatePage_AP2_Page2 writes the same values as literals,
-    ''' so changing a constant here does not change that page.
+    ''' Colours are "#RRGGBB" hex strings.
     ''' </summary>
     Public Const ColorGray As String = "#3C3C3C"
     Public Const ColorWhite As String = "#FFFFFF"
@@ -86,7 +85,7 @@ Public Class CreatePage
         sg.TextSkipLines(strActiveApp, 3)
         ' The file name is appended to imagepath with no separator between them, so imagepath must
         ' already end with one.
-        sg.Image(strActiveApp, "150", "80", "C", PageInfo.imagepath + "welcome.bmp")
+        sg.Image(strActiveApp, "150", "80", ImageAlignment, PageInfo.imagepath + "welcome.bmp")
         sg.TextSkipLines(strActiveApp, 3)
         sg.Text(strActiveApp, Nothing, ColorGreen, Nothing, PRESS_ANY_KEY)
 
@@ -117,7 +116,7 @@ Public Class CreatePage
         strActiveApp = ""
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterSelect, Nothing)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE0_Title0, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE0_Title0, Center)
         sg.TextSkipLines(strActiveApp, 1)
 
         ' PageInfo.index picks the highlighted entry: 1 draws Inventory in yellow, 2 draws Patient
@@ -167,7 +166,7 @@ Public Class CreatePage
         ' right-hand footer. Pages that end in a choice or in "press any key" pass KeyMaskNS.
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, Nothing, Nothing, FooterBack)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE1_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE1_TITLE, Center)
         sg.TextSkipLines(strActiveApp, 1)
         sg.Text(strActiveApp, Nothing, ColorYellow, Nothing, AP1_PAGE1_TEXT)
         sg.TextSkipLines(strActiveApp, 1)
@@ -201,7 +200,7 @@ Public Class CreatePage
 
         ' This page keeps the "Stock Taking" title rather than "Item Details", and param(0) is
         ' followed directly by the message with no skipped line.
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE1_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE1_TITLE, Center)
         sg.TextSkipLines(strActiveApp, 1)
         sg.Text(strActiveApp, Nothing, ColorBlue, Nothing, PageInfo.param(0))
 
@@ -224,7 +223,7 @@ Public Class CreatePage
         strActiveApp = ""
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, Nothing, Nothing, FooterCancel)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
 
@@ -256,7 +255,7 @@ Public Class CreatePage
         strActiveApp = ""
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterCorrect, FooterIncorrect)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
 
@@ -289,7 +288,7 @@ Public Class CreatePage
         strActiveApp = ""
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterSave, FooterCancel)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
 
@@ -324,7 +323,7 @@ Public Class CreatePage
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterOK, FooterCancel)
 
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, Center)
         sg.TextSkipLines(strActiveApp, 1)
 
         sg.TextList(strActiveApp, Nothing, ColorCyan, Nothing, AP1_PAGE2_TL1, Nothing, ColorWhite, Nothing, PageInfo.param(0))
@@ -380,7 +379,7 @@ Public Class CreatePage
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, Nothing, Nothing, FooterBack)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT, Center)
         sg.TextSkipLines(strActiveApp, 1)
 
         sg.Text(strActiveApp, Nothing, ColorYellow, Nothing, TEXTCONTENT_1)
@@ -398,18 +397,18 @@ Public Class CreatePage
         Dim arrDocData As Byte()
         strActiveApp = ""
 
-        sg.StartDocText(strActiveApp, "#000000", "#FFFFFF", PageInfo.Codepage, KeyMaskNS, FooterCorrect, FooterIncorrect)
+        sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterCorrect, FooterIncorrect)
 
-        sg.TextTitle(strActiveApp, "#008AFF", "#FFFFFF", PageInfo.Codepage, TEXTCONTENT_2, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, Center)
 
         ' Reads param(0) to param(4); param(4) is an image file name joined straight onto
         ' imagepath.
         sg.Image(strActiveApp, ImageWidth, ImageHeight, ImageAlignment, PageInfo.imagepath + PageInfo.param(4))
 
-        sg.TextList(strActiveApp, Nothing, "#008080", Nothing, TEXT_LIST_1_1, Nothing, "#FFFFFF", Nothing, PageInfo.param(0))
-        sg.TextList(strActiveApp, Nothing, "#008080", Nothing, TEXT_LIST_1_2, Nothing, "#FFFFFF", Nothing, PageInfo.param(1))
-        sg.TextList(strActiveApp, Nothing, "#008080", Nothing, TEXT_LIST_1_3, Nothing, "#FFFFFF", Nothing, PageInfo.param(2))
-        sg.TextList(strActiveApp, Nothing, "#008080", Nothing, TEXT_LIST_1_4, Nothing, "#FFFFFF", Nothing, PageInfo.param(3))
+        sg.TextList(strActiveApp, Nothing, ColorCyan, Nothing, TEXT_LIST_1_1, Nothing, ColorWhite, Nothing, PageInfo.param(0))
+        sg.TextList(strActiveApp, Nothing, ColorCyan, Nothing, TEXT_LIST_1_2, Nothing, ColorWhite, Nothing, PageInfo.param(1))
+        sg.TextList(strActiveApp, Nothing, ColorCyan, Nothing, TEXT_LIST_1_3, Nothing, ColorWhite, Nothing, PageInfo.param(2))
+        sg.TextList(strActiveApp, Nothing, ColorCyan, Nothing, TEXT_LIST_1_4, Nothing, ColorWhite, Nothing, PageInfo.param(3))
 
         sg.TextSkipLines(strActiveApp, 1)
 
@@ -428,7 +427,7 @@ Public Class CreatePage
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, Nothing, Nothing)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
         sg.Text(strActiveApp, Nothing, ColorBlue, Nothing, PageInfo.param(0))
@@ -455,7 +454,7 @@ Public Class CreatePage
         strActiveApp = ""
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterContinue, FooterBack)
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_4, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_4, Center)
         sg.TextSkipLines(strActiveApp, 1)
 
         ' Reads param(5) to param(9), so param needs at least ten entries. Slots 0 to 4 hold the
@@ -481,7 +480,7 @@ Public Class CreatePage
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, Nothing, Nothing, FooterBack)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
 
@@ -506,7 +505,7 @@ Public Class CreatePage
         strActiveApp = ""
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterSave, FooterCancel)
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT, Center)
         sg.TextSkipLines(strActiveApp, 1)
 
         sg.Text(strActiveApp, Nothing, ColorYellow, Nothing, TEXTCONTENT_6)
@@ -530,7 +529,7 @@ Public Class CreatePage
 
         sg.StartDocText(strActiveApp, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterOK, FooterCancel)
 
-        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, 1)
+        sg.TextTitle(strActiveApp, ColorBlue, ColorWhite, PageInfo.Codepage, TEXTCONTENT_2, Center)
 
         sg.TextSkipLines(strActiveApp, 1)
 

@@ -284,7 +284,7 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
         public void CreatePage_AP1_Page3(ref PageInfo PageInfo)
 
         {
-            string Str_AP1_Page3 = null; ;
+            string Str_AP1_Page3 = null;
             // Reads param[0] through param[2]; the array must hold at least three entries or this
             // throws before the page is sent.
             sg.StartDocText(ref Str_AP1_Page3, ColorBlack, ColorWhite, PageInfo.Codepage, null, null, FooterCancel);
@@ -362,8 +362,7 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
         public void CreatePage_AP1_Page5(ref PageInfo PageInfo)
         {
             string Str_AP1_Page5 = null;
-            // Repeats the saved item with its quantity; the confirmation text is a literal equal
-            // to AP1_PAGE3_TEXT rather than the constant itself.
+            // Repeats the saved item with its quantity, then the AP1_PAGE3_TEXT confirmation.
             sg.StartDocText(ref Str_AP1_Page5, ColorBlack, ColorWhite, PageInfo.Codepage, KeyMaskNS, FooterOK, FooterCancel);
 
             sg.TextTitle(ref Str_AP1_Page5, ColorBlue, ColorWhite, PageInfo.Codepage, AP1_PAGE2_TITLE, Center);
@@ -375,7 +374,7 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
 
             sg.TextList(ref Str_AP1_Page5, null, ColorCyan, null, AP1_PAGE3_TL4, null, ColorWhite, null, PageInfo.param[3]);
             sg.TextSkipLines(ref Str_AP1_Page5, 1);
-            sg.Text(ref Str_AP1_Page5, null, ColorYellow, null, "Record Saved!");
+            sg.Text(ref Str_AP1_Page5, null, ColorYellow, null, AP1_PAGE3_TEXT);
 
             sg.EndDocText(ref Str_AP1_Page5);
 
@@ -540,12 +539,11 @@ namespace StermDemoApp_CCharp.DataProcess.CreatePage
             sg.TextSkipLines(ref StrWelcome, 1);
 
             sg.Text(ref StrWelcome, null, ColorYellow, null, TEXTCONTENT_6);
-            // Shown in blue; the confirmation text is a literal equal to TEXTCONTENT_5 rather than
-            // the constant itself.
+            // Shown in blue, then the TEXTCONTENT_5 confirmation.
             sg.Text(ref StrWelcome, null, ColorBlue, null, PageInfo.param[9]);
 
             sg.TextSkipLines(ref StrWelcome, 2);
-            sg.Text(ref StrWelcome, null, ColorYellow, null, "Record Saved!");
+            sg.Text(ref StrWelcome, null, ColorYellow, null, TEXTCONTENT_5);
 
             sg.EndDocText(ref StrWelcome);
 
