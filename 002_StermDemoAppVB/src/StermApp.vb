@@ -75,7 +75,7 @@ Partial Public Class StermApp : Inherits Form
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub StermApp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         GetComList(comboBox1)
         ' param gets 12 slots (upper bound 11), and LookupCSV fills one per CSV column.
@@ -149,11 +149,10 @@ Partial Public Class StermApp : Inherits Form
         Dim payloadUpper As Integer = Math.Max(len - nSize - 11, -1)
         Dim bar_buf(payloadUpper) As Byte
         Dim recv_buf(payloadUpper) As Byte
-        Dim tmp_buf As Byte() = buf
-        Dim check As [String] = System.Text.Encoding.Default.GetString(tmp_buf)
+        Dim check As [String] = System.Text.Encoding.Default.GetString(buf)
         ' Byte 8 selects the record type, upper or lower case. R sets the suffix, B, Q and P
         ' carry input, K carries a key, and E resets the suffix.
-        If (tmp_buf(8) = AscW("R"c)) Or ((tmp_buf(8) = AscW("r"c))) Then
+        If (buf(8) = AscW("R"c)) Or ((buf(8) = AscW("r"c))) Then
 
             Dim tmp() As String = check.Split(New Char() {";"c})
             For i As Integer = 0 To tmp.Length - 1
@@ -170,12 +169,12 @@ Partial Public Class StermApp : Inherits Form
                 End If
             Next
 
-        ElseIf (tmp_buf(8) = AscW("B"c)) Or ((tmp_buf(8) = AscW("b"c))) Then
+        ElseIf (buf(8) = AscW("B"c)) Or ((buf(8) = AscW("b"c))) Then
 
             ' SubByteArray returns one byte more than asked for, left as zero, and
             ' GetBarcodeOrQuantity drops the last byte. Together they yield exactly
             ' bar_buf.Length bytes, so change both or neither.
-            bar_buf = SubByteArray(tmp_buf, 10, bar_buf.Length())
+            bar_buf = SubByteArray(buf, 10, bar_buf.Length())
             Dim bar_quant As Byte() = GetBarcodeOrQuantity(bar_buf)
             Dim Read_value As [String] = System.Text.Encoding.Default.GetString(bar_quant)
 
@@ -215,9 +214,9 @@ Partial Public Class StermApp : Inherits Form
                 Case Else
                     CP.CreatePage_Empty(Page_Info)
             End Select
-        ElseIf tmp_buf(8) = AscW("Q"c) Or tmp_buf(8) = AscW("q"c) Then
+        ElseIf buf(8) = AscW("Q"c) Or buf(8) = AscW("q"c) Then
 
-            recv_buf = SubByteArray(tmp_buf, 10, recv_buf.Length())
+            recv_buf = SubByteArray(buf, 10, recv_buf.Length())
             Dim bar_quant As Byte() = GetBarcodeOrQuantity(recv_buf)
             Dim Read_value As [String] = System.Text.Encoding.Default.GetString(bar_quant)
             Select Case g_APChoose
@@ -229,9 +228,9 @@ Partial Public Class StermApp : Inherits Form
                     CP.CreatePage_Empty(Page_Info)
             End Select
 
-        ElseIf tmp_buf(8) = AscW("P"c) Or tmp_buf(8) = AscW("p"c) Then
+        ElseIf buf(8) = AscW("P"c) Or buf(8) = AscW("p"c) Then
 
-            recv_buf = SubByteArray(tmp_buf, 10, recv_buf.Length())
+            recv_buf = SubByteArray(buf, 10, recv_buf.Length())
             Dim bar_quant As Byte() = GetBarcodeOrQuantity(recv_buf)
             Dim Read_value As [String] = System.Text.Encoding.Default.GetString(bar_quant)
             Select Case g_APChoose
@@ -266,12 +265,12 @@ Partial Public Class StermApp : Inherits Form
                     CP.CreatePage_Empty(Page_Info)
             End Select
 
-        ElseIf (tmp_buf(8) = AscW("K"c)) Or (tmp_buf(8) = AscW("k"c)) Then
+        ElseIf (buf(8) = AscW("K"c)) Or (buf(8) = AscW("k"c)) Then
             ' Key frames need byte 10, the key character.
-            If tmp_buf.Length <= 10 Then
+            If buf.Length <= 10 Then
                 Return
             End If
-            ch = tmp_buf(10)
+            ch = buf(10)
             ' L moves forward, R moves back, and U and D step the menu selection. Any key
             ' leaves the welcome page, and pages 12 and 23 return to their scan page on any
             ' key.
@@ -431,7 +430,7 @@ Partial Public Class StermApp : Inherits Form
                     CP.CreatePage_Empty(Page_Info)
 
             End Select
-        ElseIf tmp_buf(8) = AscW("E"c) Or tmp_buf(8) = AscW("e"c) Then
+        ElseIf buf(8) = AscW("E"c) Or buf(8) = AscW("e"c) Then
 
             ' Restores the default CR LF suffix and re-registers with it.
             RecordSuffix(0) = &HD
@@ -618,14 +617,12 @@ Partial Public Class StermApp : Inherits Form
         Dim is_exist As Boolean = False
         Dim container(dt.Columns.Count() - 1) As String
         Dim count As Integer
-        Dim temp_str As String
         For Each dc As DataColumn In dt.Columns
             container(count) = dc.ColumnName
             count = count + 1
         Next
 
         For Each dr As DataRow In dt.Rows
-            temp_str = dr(0).ToString()
             If dr(0).ToString() = Read_value.ToString() Then
                 Page_Info.param(0) = dr(0).ToString()
                 For i As Integer = 0 To dt.Columns.Count - 1
@@ -649,8 +646,7 @@ Partial Public Class StermApp : Inherits Form
 
     Public Function ModfCSV(ByVal dt As DataTable, ByVal path As String, ByRef Page_Info As PageInfo) As Integer
         Dim sb As New StringBuilder
-        Dim DoTB As DataTable = dt
-        Dim col_num As Integer = DoTB.Columns.Count()
+        Dim col_num As Integer = dt.Columns.Count()
         Dim key_value As String = Page_Info.param(0)
 
         ' FileMode.Create truncates the file as soon as it is opened. The new content is
@@ -662,22 +658,22 @@ Partial Public Class StermApp : Inherits Form
         ' file, param(9) for the patient-care file. It goes into the last column of every row
         ' whose first column equals param(0).
         If path = g_IniDtata.CSVName01 Then
-            For Each dr As DataRow In DoTB.Rows
+            For Each dr As DataRow In dt.Rows
                 If (dr(0) = key_value) Then
                     dr(col_num - 1) = Page_Info.param(3)
                 End If
             Next
         ElseIf path = g_IniDtata.CSVName02 Then
-            For Each dr As DataRow In DoTB.Rows
+            For Each dr As DataRow In dt.Rows
                 If (dr(0) = key_value) Then
                     dr(col_num - 1) = Page_Info.param(9)
                 End If
             Next
         End If
 
-        For i As Integer = 0 To DoTB.Columns.Count - 1
-            sb.Append(DoTB.Columns(i).ColumnName)
-            If (i = DoTB.Columns.Count - 1) Then
+        For i As Integer = 0 To dt.Columns.Count - 1
+            sb.Append(dt.Columns(i).ColumnName)
+            If (i = dt.Columns.Count - 1) Then
                 sb.Append(vbCrLf)
             Else
                 sb.Append(",")
@@ -748,7 +744,7 @@ Partial Public Class StermApp : Inherits Form
         End If
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub StermApp_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         CP.QuitPage(Page_Info)
         ' Disconnecting first stops the notification that writes into the buffer handed to
         ' EnableDecodeNotify; the buffer is released only here, when the form closes.
