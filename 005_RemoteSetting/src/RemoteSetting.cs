@@ -46,7 +46,7 @@ namespace RemoteSetting
         // used by: reading Code39 and EAN
         private int get_index_by_value(Byte value)
         {
-            return (int)value;
+            return value;
         }
 
         /// <summary>
@@ -627,7 +627,7 @@ namespace RemoteSetting
             string str = enterSetting.msgcontent;
             // Encoded with the same code page that is sent to the device, so the device decodes
             // the bytes as intended.
-            buf = System.Text.Encoding.GetEncoding((int)param.CodePage).GetBytes(str);
+            buf = System.Text.Encoding.GetEncoding(param.CodePage).GetBytes(str);
             if (buf.Length < buf2.Length)
                 Array.Copy(buf, buf2, buf.Length);
             // The encoded message must be at most 1023 bytes so that it and its terminating zero
@@ -676,7 +676,7 @@ namespace RemoteSetting
             byte[] buf;
             byte[] buf2 = new byte[1024];
             string str = exitSetting.msgcontent;
-            buf = System.Text.Encoding.GetEncoding((int)param.CodePage).GetBytes(str);
+            buf = System.Text.Encoding.GetEncoding(param.CodePage).GetBytes(str);
             if (buf.Length < buf2.Length)
                 Array.Copy(buf, buf2, buf.Length);
             buf2[buf.Length] = 0; // '\0'+1

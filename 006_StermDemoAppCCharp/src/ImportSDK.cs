@@ -41,7 +41,7 @@ namespace StermDemoApp_CCharp
         /// Return: 1=return successful /0=failed
         /// </summary>
         [DllImport(Dllname, EntryPoint = "Disconnect")]
-        public static extern int Disconnect(int i);
+        public static extern int Disconnect(int hConnect);
 
         /// <summary>
         /// Function name: IfConnected
@@ -68,7 +68,7 @@ namespace StermDemoApp_CCharp
         /// Return: 1=successful / 0=not successful
         /// </summary>        
         [DllImport(Dllname, EntryPoint = "EnableDecodeNotify")]
-        public static extern int EnableDecodeNotify(int h, IntPtr hWnd, uint Option, IntPtr info, int BufferSize, DelegateNotifyCallBack callback);
+        public static extern int EnableDecodeNotify(int hConnect, IntPtr hWnd, uint Option, IntPtr info, int BufferSize, DelegateNotifyCallBack callback);
 
         #endregion
 
@@ -81,7 +81,7 @@ namespace StermDemoApp_CCharp
         /// Return: 1=successful / 0=not successful
         /// </summary>     
         [DllImport(Dllname, EntryPoint = "SendSTermData")]
-        public static extern int SendSTermData(int h, byte[] Data, int DataLen);
+        public static extern int SendSTermData(int hConnect, byte[] Data, int DataLen);
 
         #endregion
 
