@@ -274,49 +274,10 @@ namespace StermDemoApp_CCharp
                     break;
                 case 'P':
                 case 'p':
-                    switch (g_APChoose)
-                    {
-                        case 11:
-                            found = LookupCSV(CSV01, bar_quant, ref Page_Info);
-                            if (found != 0)
-                            {
-                                CP.CreatePage_AP1_Page2(ref Page_Info);
-                                g_APChoose = 12;
-                            }
-                            else
-                            {
-                                CP.CreatePage_AP1_Page3_1(ref Page_Info);
-                                g_APChoose = 131;
-                            }
-                            break;
-                        case 13:
-                            Page_Info.param[3] = Read_value;
-                            CP.CreatePage_AP1_Page4(ref Page_Info);
-                            g_APChoose = 14;
-                            break;
-                        case 21:
-                            found = LookupCSV(CSV02, bar_quant, ref Page_Info);
-                            if (found != 0)
-                            {
-                                CP.CreatePage_AP2_Page3(ref Page_Info);
-                                g_APChoose = 23;
-                            }
-                            else
-                            {
-                                CP.CreatePage_AP2_Page2(ref Page_Info);
-                                g_APChoose = 22;
-                            }
-                            break;
-                        case 245:
-                            Page_Info.param[9] = Read_value;
-                            CP.CreatePage_AP2_Page4_7(ref Page_Info);
-                            g_APChoose = 247;
-                            break;
-                        default:
-                            CP.CreatePage_Empty(ref Page_Info);
-                            break;
-                    }
-                    break;
+                    // P carries either input: a quantity on page 13, as Q does, else a barcode.
+                    if (g_APChoose == 13)
+                        goto case 'Q';
+                    goto case 'B';
                 case 'K':
                 case 'k':
                     // Key frames need byte 10, the key character.
